@@ -1,5 +1,5 @@
 <%@ Page Language="VB" AutoEventWireup="false"
-    Inherits="IP_CanteenBillPatientWise" CodeFile="CanteenBillPatientWise.aspx.vb" %>
+    Inherits="IP_CanteenBillPatientWise" CodeBehind="CanteenBillPatientWise.aspx.vb" %>
 
 <!DOCTYPE html PUBLIC "-//W3C//DTD XHTML 1.0 Transitional//EN" "http://www.w3.org/TR/xhtml1/DTD/xhtml1-transitional.dtd">
 
