@@ -32,9 +32,55 @@ Public Class PageTests
         Return Text(GetPage(signedIn.Headers.Location.OriginalString))
     End Function
 
+    ''' <summary>Loads a patient number on the bill page html and returns the answer.</summary>
+    Private Function Load(ByVal html As String, ByVal ptNo As String) As String
+        Return Text(PostBack(PageUrl, html, "txtPatient", ptNo, "btLoad", "LoadData"))
+    End Function
+
+    Private Shared Function Value(ByVal html As String, ByVal id As String) As String
+        Return Regex.Match(html, "id=""" & id & """[^>]*?value=""([^""]*)""").Groups(1).Value
+    End Function
+
+    Private Shared Function Cells(ByVal html As String) As String()
+        Return Regex.Matches(html, "<td[^>]*>\s*([^<]*?)\s*</td>").Select(Function(m) m.Groups(1).Value).ToArray()
+    End Function
+
     <Fact>
     Public Sub OpensBehindTheSessionCheck()
         Assert.Equal("/Login.aspx?ReturnUrl=%2fIP%2fCanteenBillPatientWise.aspx", GetPage(PageUrl).Headers.Location.OriginalString)
         Assert.Contains("id=""txtPatient""", SignIn())
     End Sub
+
+    <Fact>
+    Public Sub LoadsThePatientsBill()
+        Dim html As String = Load(SignIn(), "1")
+        Assert.Equal({"0000000001", "Ravi Kumar", "Male", "34 Yrs,2 Months,5 Days", "B-101"},
+                     {Value(html, "txtPatient"), Value(html, "txtPatName"), Value(html, "txtGender"), Value(html, "txtAge"), Value(html, "txtBed")})
+        Dim rows As String() = Cells(html)
+        Assert.Equal(12 * 6, rows.Length)
+        Assert.Equal({Day(-2), "CM0001", "Item 2", "2", "20.50", "41.00"}, rows.Skip(6).Take(6))
+        Assert.Equal({Day(-1), "CM0002", "Item 6", "6", "60.50", "363.00"}, rows.Skip(66))
+    End Sub
+
+    <Fact>
+    Public Sub LoadWarnsOfWhatItCannotShow()
+        Dim page As String = SignIn()
+        Dim unknown As String = Load(page, "99")
+        Assert.Contains("ShowError('Warning','No such patient number');", unknown)
+        Assert.Equal("", Value(unknown, "txtPatient"))
+        Dim discharged As String = Load(page, "3")
+        Assert.Contains("ShowError('Info','No data found');", discharged)
+        Assert.Equal("", Value(discharged, "txtPatName"))
+        ' Loaded after a patient with bills, a patient with none leaves no rows.
+        Dim noBills As String = Load(Load(page, "1"), "2")
+        Assert.Contains("ShowError('Info','No data found');", noBills)
+        Assert.Empty(Cells(noBills))
+        Assert.Equal("Transgender", Value(noBills, "txtGender"))
+        Assert.Equal("Other", Value(Load(page, "5"), "txtGender"))
+        Assert.Equal("", Value(Load(page, "4"), "txtPatName"))
+    End Sub
+
+    Private Shared Function Day(ByVal offset As Integer) As String
+        Return Date.Today.AddDays(offset).ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
+    End Function
 End Class

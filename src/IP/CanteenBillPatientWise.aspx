@@ -116,8 +116,7 @@
 
                         <asp:Repeater ID="rptCanteenBill" runat="server">
                             <HeaderTemplate>
-                        
-                            
+                                <table style="width: 100%;">
                             </HeaderTemplate>
                             <ItemTemplate>
                                 <body>
