@@ -80,6 +80,25 @@ Public Class PageTests
         Assert.Equal("", Value(Load(page, "4"), "txtPatName"))
     End Sub
 
+    <Fact>
+    Public Sub PrintsTheLoadedBill()
+        Dim page As String = SignIn()
+        Dim loaded As String = Load(page, "1")
+        Dim print As Uri = PostBack(PageUrl, loaded, "btnPrint", "Print [Alt+P]").Headers.Location
+        Assert.Equal("/IP/dietPendingReport.aspx?IpNo=IP0001", print.OriginalString)
+        Dim report As String = Text(GetPage(print.OriginalString))
+        Assert.Contains("window.print();", report)
+        Assert.Equal(Cells(loaded), Cells(report))
+        ' Before any load there is no admission to print.
+        Dim empty As Uri = PostBack(PageUrl, page, "btnPrint", "Print [Alt+P]").Headers.Location
+        Assert.Contains("No data found", Text(GetPage(empty.OriginalString)))
+    End Sub
+
+    <Fact>
+    Public Sub CloseSendsTheClosingScript()
+        Assert.Contains("window.close();", Text(PostBack(PageUrl, SignIn(), "btnClose", "Close[Alt+O]")))
+    End Sub
+
     Private Shared Function Day(ByVal offset As Integer) As String
         Return Date.Today.AddDays(offset).ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
     End Function

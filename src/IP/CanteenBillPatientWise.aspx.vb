@@ -83,6 +83,10 @@ Partial Public Class IP_CanteenBillPatientWise
         Response.Redirect("dietPendingReport.aspx?IpNo=" & hdIpno.Value)
     End Sub
 
+    Protected Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
+        _grenscript.RunScript(Me, "window.close();", False)
+    End Sub
+
     ''' <summary>
     ''' Every code other than M, F or T, including empty, maps to Other.
     ''' </summary>
