@@ -13,11 +13,11 @@ Public Class PageTests
         Return response.Content.ReadAsStringAsync().Result
     End Function
 
-    ''' <summary>Posts html's form back to url with its hidden __ fields and the given name, value pairs.</summary>
+    ''' <summary>Posts html's form back to url with its hidden and text inputs and the given name, value pairs.</summary>
     Private Function PostBack(ByVal url As String, ByVal html As String, ByVal ParamArray inputs() As String) As HttpResponseMessage
         Dim fields As New Dictionary(Of String, String)
-        For Each m As Match In Regex.Matches(html, "name=""(__\w+)"" id=""\w+"" value=""([^""]*)""")
-            fields(m.Groups(1).Value) = WebUtility.HtmlDecode(m.Groups(2).Value)
+        For Each tag As Match In Regex.Matches(html, "<input[^>]*type=""(hidden|text)""[^>]*>")
+            fields(Regex.Match(tag.Value, "name=""([^""]+)""").Groups(1).Value) = WebUtility.HtmlDecode(Regex.Match(tag.Value, "value=""([^""]*)""").Groups(1).Value)
         Next
         For i As Integer = 0 To inputs.Length - 1 Step 2
             fields(inputs(i)) = inputs(i + 1)
@@ -65,19 +65,21 @@ Public Class PageTests
     <Fact>
     Public Sub LoadWarnsOfWhatItCannotShow()
         Dim page As String = SignIn()
-        Dim unknown As String = Load(page, "99")
+        ' Loaded after a patient with bills, neither leaves that patient's details, rows or admission to print.
+        Dim unknown As String = Load(Load(page, "1"), "99")
         Assert.Contains("ShowError('Warning','No such patient number');", unknown)
-        Assert.Equal("", Value(unknown, "txtPatient"))
-        Dim discharged As String = Load(page, "3")
+        Assert.Equal({"", "", "", ""}, {Value(unknown, "txtPatient"), Value(unknown, "txtPatName"), Value(unknown, "hdIpno"), String.Concat(Cells(unknown))})
+        Dim discharged As String = Load(Load(page, "1"), "3")
         Assert.Contains("ShowError('Info','No data found');", discharged)
-        Assert.Equal("", Value(discharged, "txtPatName"))
+        Assert.Equal({"", "", ""}, {Value(discharged, "txtPatName"), Value(discharged, "hdIpno"), String.Concat(Cells(discharged))})
+        Assert.Equal("/IP/dietPendingReport.aspx?IpNo=", PostBack(PageUrl, discharged, "btnPrint", "Print [Alt+P]").Headers.Location.OriginalString)
         ' Loaded after a patient with bills, a patient with none leaves no rows.
         Dim noBills As String = Load(Load(page, "1"), "2")
         Assert.Contains("ShowError('Info','No data found');", noBills)
         Assert.Empty(Cells(noBills))
         Assert.Equal("Transgender", Value(noBills, "txtGender"))
         Assert.Equal("Other", Value(Load(page, "5"), "txtGender"))
-        Assert.Equal("", Value(Load(page, "4"), "txtPatName"))
+        Assert.Equal("", Value(Load(Load(page, "1"), "4"), "txtPatName"))
     End Sub
 
     <Fact>

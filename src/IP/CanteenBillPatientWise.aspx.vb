@@ -49,6 +49,14 @@ Partial Public Class IP_CanteenBillPatientWise
         ' lookups.
         Ptno = New PatientBLL().PatientNumberConvert(Ptno.Trim)
         txtPatient.Value = Ptno
+        ' Nothing from the previously loaded patient is kept to be shown or printed.
+        hdIpno.Value = ""
+        txtPatName.Value = ""
+        txtGender.Value = ""
+        txtAge.Value = ""
+        txtBed.Value = ""
+        rptCanteenBill.DataSource = New DataTable
+        rptCanteenBill.DataBind()
         Dim Ptname As String = _IPAdmissionBLL.GetPatientName(Ptno)
         If Ptname = "" Then
             _grenscript.RunScript(Me, "ShowError('Warning','No such patient number');", False)
