@@ -10,7 +10,9 @@ done
 if [ -n "$missing" ]; then
     apt-get update && apt-get install -y $missing
 fi
-pg_ctlcluster "$(ls /etc/postgresql | head -n 1)" main start 2>/dev/null || true
+pg=$(ls /etc/postgresql | head -n 1)
+# A lock file left by a server that no longer runs stops a new one from starting.
+pg_ctlcluster $pg main status >/dev/null 2>&1 || { rm -f /var/run/postgresql/.s.PGSQL.*.lock; pg_ctlcluster $pg main start; }
 cd /tmp
 su postgres -c "psql -tAc \"SELECT 1 FROM pg_roles WHERE rolname = 'canteen'\"" | grep -q 1 ||
     su postgres -c "psql -qc \"CREATE ROLE canteen LOGIN PASSWORD 'canteen'\""
