@@ -5,14 +5,14 @@ Partial Public Class IP_CanteenBillPatientWise
     Inherits System.Web.UI.Page
     Private _dt As New DataTable
     Private _IPAdmissionBLL As New IPAdmissionBLL
-    Private _grenscript As New GenFunction
+    Private _GenFunction As New GenFunction
     Dim type As String = ""
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        _grenscript.CheckSession()
-        _grenscript.RunScript(Me, "setPageNation()", False)
+        _GenFunction.CheckSession()
+        _GenFunction.RunScript(Me, "setPageNation()", False)
         If Not IsPostBack Then
-            _grenscript.RunScript(Me, "setPageNation()", False)
+            _GenFunction.RunScript(Me, "setPageNation()", False)
         End If
     End Sub
 
@@ -22,12 +22,12 @@ Partial Public Class IP_CanteenBillPatientWise
             rptCanteenBill.DataSource = _dt
             rptCanteenBill.DataBind()
         Else
-            _grenscript.RunScript(Me, "ShowError('Info','No data found');", False)
+            _GenFunction.RunScript(Me, "ShowError('Info','No data found');", False)
             ' Binding an empty table clears rows left from a previously loaded patient.
             Dim dummyds As New DataTable
             rptCanteenBill.DataSource = dummyds
             rptCanteenBill.DataBind()
-            _grenscript.RunScript(Me, " $('#dvMain').height($(window).height() - ($(window).height() / 5));", True)
+            _GenFunction.RunScript(Me, " $('#dvMain').height($(window).height() - ($(window).height() / 5));", True)
             txtPatient.Value = ""
             txtPatient.Focus()
         End If
@@ -59,7 +59,7 @@ Partial Public Class IP_CanteenBillPatientWise
         rptCanteenBill.DataBind()
         Dim Ptname As String = _IPAdmissionBLL.GetPatientName(Ptno)
         If Ptname = "" Then
-            _grenscript.RunScript(Me, "ShowError('Warning','No such patient number');", False)
+            _GenFunction.RunScript(Me, "ShowError('Warning','No such patient number');", False)
             txtPatient.Value = ""
             txtPatient.Focus()
             Exit Sub
@@ -71,7 +71,7 @@ Partial Public Class IP_CanteenBillPatientWise
             ' The print button reads the admission number from here.
             hdIpno.Value = Ipno
         Else
-            _grenscript.RunScript(Me, "ShowError('Info','No data found');", False)
+            _GenFunction.RunScript(Me, "ShowError('Info','No data found');", False)
             Exit Sub
         End If
         Dim dt As DataTable = _IPAdmissionBLL.GetPatientInfo(Ptno, Session("hocode").ToString())
@@ -83,8 +83,8 @@ Partial Public Class IP_CanteenBillPatientWise
             txtBed.Value = dt.Rows(0)("BDC_NO").ToString
         End If
         BindData(Ipno)
-        _grenscript.RunScript(Me, "setPageNation()", True)
-        _grenscript.RunScript(Me, " $('#dvMain').height($(window).height() - ($(window).height() / 5));", True)
+        _GenFunction.RunScript(Me, "setPageNation()", True)
+        _GenFunction.RunScript(Me, " $('#dvMain').height($(window).height() - ($(window).height() / 5));", True)
     End Sub
 
     Protected Sub btnPrint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPrint.Click
@@ -92,7 +92,7 @@ Partial Public Class IP_CanteenBillPatientWise
     End Sub
 
     Protected Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
-        _grenscript.RunScript(Me, "window.close();", False)
+        _GenFunction.RunScript(Me, "window.close();", False)
     End Sub
 
     ''' <summary>

@@ -6,10 +6,10 @@ Imports Cylaza.Mediware.CAS.Domain
 Partial Public Class IP_dietPendingReport
     Inherits System.Web.UI.Page
     Private _IPAdmissionBLL As New IPAdmissionBLL
-    Private _grenscript As New GenFunction
+    Private _GenFunction As New GenFunction
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        _grenscript.CheckSession()
+        _GenFunction.CheckSession()
         Dim IpNo As String = Request.QueryString("IpNo") & ""
         lblIpNo.Text = IpNo
         Dim dt As DataTable = _IPAdmissionBLL.ipCanteenBillDetails(IpNo)
