@@ -24,8 +24,7 @@ Partial Public Class IP_CanteenBillPatientWise
         Else
             _GenFunction.RunScript(Me, "ShowError('Info','No data found');", False)
             ' Binding an empty table clears rows left from a previously loaded patient.
-            Dim dummyds As New DataTable
-            rptCanteenBill.DataSource = dummyds
+            rptCanteenBill.DataSource = New DataTable
             rptCanteenBill.DataBind()
             _GenFunction.RunScript(Me, " $('#dvMain').height($(window).height() - ($(window).height() / 5));", True)
             txtPatient.Value = ""
@@ -43,8 +42,7 @@ Partial Public Class IP_CanteenBillPatientWise
     End Sub
 
     Protected Sub btLoad_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btLoad.Click
-        Dim Ptno As String = ""
-        Ptno = txtPatient.Value
+        Dim Ptno As String = txtPatient.Value
         ' The patient number is normalised and written back, so the box shows the form used for
         ' lookups.
         Ptno = New PatientBLL().PatientNumberConvert(Ptno.Trim)
