@@ -1,5 +1,4 @@
 Imports Cylaza.Mediware.CAS.Domain
-Imports System.Globalization
 
 Partial Public Class IP_CanteenBillPatientWise
     Inherits System.Web.UI.Page
